@@ -247,8 +247,8 @@ Module HelpModule
                 sHelpQuery = "select ctrlcode,ctrldesc from glcontrols" & sYearTag & " "
                 sHelpCond1 = "(iscancel is null or iscancel<=0) and (inactive is null or inactive<=0) "
                 sHelpCond2 = ""
-                sHelpOrder = "acctdesc"
-                sHelpColName = "acctdesc"
+                sHelpOrder = "ctrldesc"
+                sHelpColName = "ctrldesc"
                 sHelpRSet = sHelpQuery & "where " & sHelpCond1 & " " & sHelpCond2 & " order by " & sHelpOrder
 
             Case "CLASSCODE"
