@@ -10,6 +10,7 @@ Public Class FindWindTests
         Assert.Equal("Find : References", sCapt)
         Assert.Equal({"R2", "R1"}, Codes())
         Assert.Equal("R9", Answer("REFERENCE", "R9", "", Nothing, Nothing))
+        Assert.Equal("R1", Answer("REFERENCE", "R1", "", Nothing, ""))
     End Sub
 
     <Fact>

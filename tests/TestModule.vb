@@ -15,7 +15,8 @@ Module TestModule
 
     ' Calls HelpShow as an entry screen does and answers the window it opens: types sFind into
     ' the search box (when not Nothing), keeps the caption and rows in sCapt and oRows, then picks
-    ' the row whose first column is sPick, or cancels when sPick is Nothing.
+    ' the row whose first column is sPick (else the row already selected), or cancels when sPick
+    ' is Nothing.
     Function Answer(ByVal sField As String, ByVal sValu As String, ByVal sRetu As String, ByVal sFind As String, ByVal sPick As String) As String
         Dim oIdle As EventHandler = Nothing
         oRows = Nothing
