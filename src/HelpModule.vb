@@ -428,6 +428,7 @@ Module HelpModule
                     .finditemcode.Text = sHelpCurrValu
                     .brancode.Text = oCol
                     .ShowDialog()
+                    .Dispose()
                 End With
             Case "REFITEMCODE"
 
@@ -633,6 +634,7 @@ Module HelpModule
         If sHelpExst = True Then
             Dim frmcodefll As New FindWind
             frmcodefll.ShowDialog()
+            frmcodefll.Dispose()
         End If
         HelpShow = sHelpSele
         ' sHelpSele was reset to False at the start, so it is True only if a dialog shown during
