@@ -636,7 +636,6 @@ Module HelpModule
             frmcodefll.ShowDialog()
             frmcodefll.Dispose()
         End If
-        HelpShow = sHelpSele
         ' sHelpSele was reset to False at the start, so it is True only if a dialog shown during
         ' this call set it. Otherwise the current value comes back, which is "" for the cases that
         ' cleared currValu.
