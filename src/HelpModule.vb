@@ -13,7 +13,7 @@ Module HelpModule
     Public Function HelpShow(ByVal memVar As String, ByVal progName As String, ByVal currValu As String, ByVal retuCol As String, ByVal currBranCode As Integer, Optional ByVal oCol As String = "") As String
         'memVar - the variable name / Column name   further change for picklist
         'progName - The Program Name
-        'currValu - Currently selected value so that the radio bu tton can be set on show
+        'currValu - Currently selected value so that the radio button can be set on show
         'retuCol - Col name in find window from where value should be returned
         memVar = UCase(memVar)
         ' memVar is upper-cased before the Select Case, so callers may pass the field name in any
@@ -157,7 +157,7 @@ Module HelpModule
                 sHelpCapt = "Find : Document"
                 sHelpExst = False
                 sHelpColWidth = "20,60,"
-                sHelpCol = 0 ' Docuemnt No is Required 
+                sHelpCol = 0 ' Document No is Required 
                 sHelpDescCol = 1 ' For the Descriptions
                 If Not (InStr("CR,CP,BR,BP,JV,RV,PV,PC,RVC,PVV", sHelpCurrValu) = 0) Then
                 ElseIf sHelpCurrValu = "WMSINW" Then
